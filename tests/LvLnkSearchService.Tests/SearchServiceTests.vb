@@ -15,7 +15,7 @@ Public Class ServerFixture
         Me.server.Start()
     End Sub
 
-    Public Shared Function FreePort() As Integer
+    Private Shared Function FreePort() As Integer
         Dim probe As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, System.Net.IPEndPoint).Port
