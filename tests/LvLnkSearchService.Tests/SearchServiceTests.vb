@@ -93,7 +93,7 @@ Public Class SearchServiceTests
         Me.service.GetDataCollections()
         Dim renewed As String = Me.service.OTAuthenticationValue.AuthenticationToken
         Assert.NotEqual("first-token", renewed)
-        Me.service.GetSupportedQueryLanguages()
+        Me.service.Search(SearchRequest("report", 0, 10), Nothing)
         Assert.NotEqual(renewed, Me.service.OTAuthenticationValue.AuthenticationToken)
         Me.service.OTAuthenticationValue = Nothing
         Assert.Contains("no valid token", Assert.Throws(Of SoapHeaderException)(Sub() Me.service.GetDataCollections()).Message)
